@@ -36,7 +36,7 @@ Public Class NS_StoreRequisition
         Me.hdnOutletCode.Value = Session("OutletCode").ToString
 
         oDataTable = oGentStore.GetOutlets(Session("OutletCode").ToString)
-        Me.div_lblOutlet.InnerText = oDataTable(0)("OUC_DESC").ToString
+        Me.div_lblOutlet.InnerText = oDataTable.Rows(0)("OUC_DESC").ToString
 
         '-------------------------------------------------------------------------------------------
     End Sub
@@ -163,7 +163,7 @@ REQUEST_ADDED:
         oReqLookup.outletCode = oSrDTO.outletCode
         oReqLookup.StoreReqFinYear = oSettings.GetFinancialYear(Date.Now.Date)
         Dim oDtStoredReq As DataTable = oStoreReqBLL.GetStoreRequestsList(oReqLookup)
-        oSrDTO.StoreRqtBy = oDtStoredReq(0)("ReqUser").ToString
+        oSrDTO.StoreRqtBy = oDtStoredReq.Rows(0)("ReqUser").ToString
         oSrDTO.StoreRqtTo = hdnReqTo.Value
         oSrDTO.StoreCode = hdnStoreCode.Value
         oSrDTO.PharmCode = hdnPharCode.Value
@@ -458,10 +458,10 @@ REQUEST_ADDED:
                 oDataTable = oStoreReqBLL.GetStoreRequestsList(oSrDTO)
 
                 ' GETTING SRC SERIAL NO IN ORDER TO REFELECT IN REPEATER           
-                Me.hdnReqDocId.Value = oDataTable(0)("SrNo")
-                Me.div_lblDocId.InnerText = oDataTable(0)("SrNo")
+                Me.hdnReqDocId.Value = oDataTable.Rows(0)("SrNo")
+                Me.div_lblDocId.InnerText = oDataTable.Rows(0)("SrNo")
 
-                Me.hdnReqType.Value = oDataTable(0)("ReqType")
+                Me.hdnReqType.Value = oDataTable.Rows(0)("ReqType")
                 If Me.hdnReqType.Value = "P" Then
                     sel_ReqTyle.SelectedIndex = 0
                 Else
@@ -469,10 +469,10 @@ REQUEST_ADDED:
                 End If
                 Me.sel_ReqTyle.Disabled = True
 
-                Me.hdnReqtBy.Value = oDataTable(0)("ReqUser")
-                Me.div_lblReqUser.InnerText = oDataTable(0)("ReqUser")
+                Me.hdnReqtBy.Value = oDataTable.Rows(0)("ReqUser")
+                Me.div_lblReqUser.InnerText = oDataTable.Rows(0)("ReqUser")
                 '--------------------------------------------
-                Me.hdnPriority.Value = oDataTable(0)("ReqPriprity")
+                Me.hdnPriority.Value = oDataTable.Rows(0)("ReqPriprity")
 
                 If Me.hdnPriority.Value = "H" Then
                     Me.Sel_Priority.SelectedIndex = 0
@@ -481,24 +481,24 @@ REQUEST_ADDED:
                 End If
 
                 '--------------------------------------------
-                Me.hdnReqTo.Value = oDataTable(0)("ReqTo")
+                Me.hdnReqTo.Value = oDataTable.Rows(0)("ReqTo")
 
                 If Me.hdnReqTo.Value = "S" Then
                     Me.Sel_ReqTo.Disabled = True
                     Me.div_reqFrom.InnerText = "Requisition From (Store)"
-                    Me.hdnStoreCode.Value = oDataTable(0)("StoreCode")
+                    Me.hdnStoreCode.Value = oDataTable.Rows(0)("StoreCode")
                     Me.div_SelReqFrom.InnerHtml = ""
-                    Me.div_SelReqFrom.InnerText = oDataTable(0)("StoreDesc")
+                    Me.div_SelReqFrom.InnerText = oDataTable.Rows(0)("StoreDesc")
                 Else
 
                     Me.Sel_ReqTo.SelectedIndex = 1
                     Me.div_reqFrom.InnerText = "Requisition From (Pharmacy)"
-                    Me.hdnPharCode.Value = oDataTable(0)("PharmCode")
+                    Me.hdnPharCode.Value = oDataTable.Rows(0)("PharmCode")
                     Me.div_SelReqFrom.InnerHtml = ""
-                    Me.div_SelReqFrom.InnerText = oDataTable(0)("PharmDesc")
+                    Me.div_SelReqFrom.InnerText = oDataTable.Rows(0)("PharmDesc")
 
                 End If
-                Me.hdnEdtDbSerialNo.Value = oDataTable(0)("StoreReqSlno")
+                Me.hdnEdtDbSerialNo.Value = oDataTable.Rows(0)("StoreReqSlno")
 
                 oDtItemList = oStoreReqBLL.GetRequestedItemList(oSrDTO)
                 oDtItemList.Columns("IndexSlno").ColumnName = "Slno"
