@@ -442,7 +442,6 @@ REQUEST_ADDED:
 
         Select Case e.CommandName
             Case "EditRow"
-                Me.hdnPageState.Value = "E"
                 '-------------------------------------------------
                 Dim oStoreReqBLL As New StoreRequisitionBLL
                 Dim oDataTable As New DataTable
@@ -452,6 +451,7 @@ REQUEST_ADDED:
                 oSrDTO.StoreReqSlno = e.CommandArgument.ToString
                 '-------------------------------------------------If Has Intent Status Changes
                 If oStoreReqBLL.CheckForIntentAuthentication(oSrDTO) = False Then Call ShowMessage("Cannot Edit Entry, Check Authentication Status", False) : Exit Sub
+                Me.hdnPageState.Value = "E"
                 '------------------------------------------------
                 oSrDTO.outletCode = CType(Session("OutletCode"), String)
                 oSrDTO.StoreReqFinYear = oSettings.GetFinancialYear(Date.Now.Date)
