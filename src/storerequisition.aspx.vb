@@ -465,7 +465,7 @@ REQUEST_ADDED:
                 If Me.hdnReqType.Value = "P" Then
                     sel_ReqTyle.SelectedIndex = 0
                 Else
-                    sel_ReqTyle.SelectedIndex = 0
+                    sel_ReqTyle.SelectedIndex = 1
                 End If
                 Me.sel_ReqTyle.Disabled = True
 
