@@ -16,7 +16,8 @@ build() {
   cp "$OUT/app/App.dll" "$SITE/bin/"
   mkdir -p "$SITE/jqueryui/js" "$SITE/jqueryui/css"
   cp "$OUT/npm/node_modules/jquery/jquery.js" "$SITE/jqueryui/js/jquery-1.9.1.js"
-  cp "$OUT/npm/node_modules/jquery-ui/jquery-ui.js" "$SITE/jqueryui/js/jquery-ui-1.10.4.js"
+  # the package's build opens with a CommonJS require of jQuery, which a browser has not got
+  sed "1s/^var jQuery = require('jquery');$//" "$OUT/npm/node_modules/jquery-ui/jquery-ui.js" > "$SITE/jqueryui/js/jquery-ui-1.10.4.js"
   cp -r "$OUT/npm/node_modules/jquery-ui-themes/themes/cupertino" "$SITE/jqueryui/css/"
   cp "$SITE/jqueryui/css/cupertino/jquery-ui.css" "$SITE/jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css"
 }
@@ -70,6 +71,8 @@ case "${1:-}" in
     trap stop EXIT
     start
     SITE_URL="http://127.0.0.1:$PORT" SITE_ROOT="$SITE" mono ~/.nuget/packages/nunit.consolerunner/3.16.3/tools/nunit3-console.exe \
-      "$OUT/tests/Tests.dll" --noresult --work="$OUT" ;;
+      "$OUT/tests/Tests.dll" --noresult --work="$OUT" | tee "$OUT/nunit.log" || rc=$?
+    sed -n 's/.*Test Count: [0-9]*, Passed: \([0-9]*\), Failed: \([0-9]*\).*/\1 passed, \2 failed/p' "$OUT/nunit.log"
+    exit "${rc:-0}" ;;
   *) echo "usage: bash site.sh build | start | stop | test" >&2; exit 2 ;;
 esac
