@@ -32,7 +32,7 @@ Public Class NS_StoreRequisition
         Me.hdnReqDocId.Value = sDocNo
         Me.div_lblReqUser.InnerText = DirectCast(Session("UserName"), String)
         Me.hdnReqtBy.Value = DirectCast(Session("UserName"), String)
-        Me.div_lblsysdate.InnerText = Date.Now.ToString("dd/MM/yyyy hh:m:ss tt", Globalization.CultureInfo.InvariantCulture)
+        Me.div_lblsysdate.InnerText = Date.Now.ToString("dd/MM/yyyy hh:mm:ss tt", Globalization.CultureInfo.InvariantCulture)
         Me.hdnOutletCode.Value = Session("OutletCode").ToString
 
         oDataTable = oGentStore.GetOutlets(Session("OutletCode").ToString)
@@ -107,7 +107,7 @@ Public Class NS_StoreRequisition
         Dim oGenFunction As New GenFunction
         Dim sAsgResult As String
 
-        If Me.RptrStoreRequestTable.Items.Count < 1 Then
+        If Me.RptrStoreRequestTable.Items.Cast(Of RepeaterItem).Count(Function(oItem) CType(oItem.FindControl("hdnItemCancel"), HtmlInputHidden).Value <> "C") < 1 Then
             oGenFunction.RunScript(Me, "ShowError('Warning','Add Item');", False)
             Return False
         Else
@@ -236,6 +236,7 @@ REQUEST_ADDED:
                 CancelMasterListEntry = False
             End If
         Catch ex As Exception
+            ShowMessage("Error on Cancelling Entry")
             CancelMasterListEntry = False
         End Try
 
@@ -316,7 +317,7 @@ REQUEST_ADDED:
                 With Me.RptrStoreRequestTable.Controls(Me.RptrStoreRequestTable.Controls.Count - 1).Controls(0)
                     If (odataTable.Select("ItemSlno='" & CType(.FindControl("hidFootItemSlno"), HtmlInputHidden).Value & "'")).Count <> 0 Then
                         oRow = (odataTable.Select("ItemSlno='" & CType(.FindControl("hidFootItemSlno"), HtmlInputHidden).Value & "'")).FirstOrDefault
-                    ElseIf (odataTable.Select("MedCode='" & CType(.FindControl("hdnFooterMedCode"), HtmlInputHidden).Value & "'")).Count = 0 Then 'Adding of Fresh Item
+                    ElseIf (odataTable.Select("MedCode='" & CType(.FindControl("hdnFooterMedCode"), HtmlInputHidden).Value & "' AND ItemCancel <> 'C'")).Count = 0 Then 'Adding of Fresh Item
                         oRow = odataTable.NewRow
                         iSlno = iSlno + 1
                         oRow("SlNo") = iSlno
@@ -338,7 +339,7 @@ REQUEST_ADDED:
                     oRow("ReoQty") = CType(.FindControl("txt_ReoQty"), HtmlInputText).Value
                     oRow("Qty") = CType(.FindControl("txt_Qty"), HtmlInputText).Value
                     ' CHECKED FOR UPDATED IN ITEM LDR LIST
-                    If (odataTable.Select("MedCode='" & CType(.FindControl("hdnFooterMedCode"), HtmlInputHidden).Value & "'")).Count = 0 Then odataTable.Rows.Add(oRow)
+                    If (odataTable.Select("MedCode='" & CType(.FindControl("hdnFooterMedCode"), HtmlInputHidden).Value & "' AND ItemCancel <> 'C'")).Count = 0 Then odataTable.Rows.Add(oRow)
                 End With
                 '---------------------------------------------------------------
                 '-------------------------------------------!

@@ -70,8 +70,8 @@ Public Class StoreRequisitionTests
         oPage.AddItem("ITM002", Amoxicillin, "4")
         oPage.Click(oPage.FieldName("DietListingimgDelete"))
         Assert.That(oPage.Html, Does.Not.Contain(Paracetamol))
-        Dim sNo As String = oPage.SaveNew()
-        Assert.That(PageClient.Execute("SELECT GROUP_CONCAT(ItemCode) FROM StoreReqItem WHERE StoreReqSlno = @p0", Slno(sNo)), [Is].EqualTo("ITM002"))
+        Dim sNo As String = oPage.SaveNew("ITM001", Paracetamol, "3")
+        Assert.That(PageClient.Execute("SELECT GROUP_CONCAT(ItemCode) FROM StoreReqItem WHERE StoreReqSlno = @p0", Slno(sNo)), [Is].EqualTo("ITM002,ITM001"))
     End Sub
 
     <Test>
@@ -98,6 +98,9 @@ Public Class StoreRequisitionTests
     Public Sub SavingWithNoItemsAsksForOne()
         Dim oPage As New PageClient
         Dim lBefore As Long = MasterCount()
+        StringAssert.Contains("ShowError('Warning','Add Item')", oPage.Click("SaveButton"))
+        oPage.AddItem("ITM001", Paracetamol, "10")
+        oPage.Click(oPage.FieldName("DietListingimgDelete"))
         StringAssert.Contains("ShowError('Warning','Add Item')", oPage.Click("SaveButton"))
         Assert.That(MasterCount(), [Is].EqualTo(lBefore))
     End Sub
