@@ -105,7 +105,6 @@ Public Class NS_StoreRequisition
     End Sub
     Public Function ValidatePage() As Boolean
         Dim oGenFunction As New GenFunction
-        Dim sAsgResult As String
 
         If Me.RptrStoreRequestTable.Items.Cast(Of RepeaterItem).Count(Function(oItem) CType(oItem.FindControl("hdnItemCancel"), HtmlInputHidden).Value <> "C") < 1 Then
             oGenFunction.RunScript(Me, "ShowError('Warning','Add Item');", False)
@@ -113,7 +112,7 @@ Public Class NS_StoreRequisition
         Else
             Dim oStoreReqBLL As New StoreRequisitionBLL
 
-            sAsgResult = oStoreReqBLL.PendingStoreReqestMaster(Session("OutletCode").ToString)
+            oStoreReqBLL.PendingStoreReqestMaster(Session("OutletCode").ToString)
             ValidatePage = True
         End If
 
@@ -134,16 +133,13 @@ Public Class NS_StoreRequisition
         oSrDTO.UserCode = Session("UserCode").ToString
         Dim iIndex As Integer
         For iIndex = 0 To Me.RptrStoreRequestTable.Items.Count - 1
-            If CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnItemCancel"), HtmlInputHidden).Value = "C" Then GoTo NEXT_ROW
+            If CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnItemCancel"), HtmlInputHidden).Value = "C" Then Continue For
             Dim oSrItemDTO As New StoreRequisItem
             oSrItemDTO.Item_Code = CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnMedCode"), HtmlInputHidden).Value
             oSrItemDTO.ReoLevel = CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnReoLevel"), HtmlInputHidden).Value
             oSrItemDTO.ReoQty = CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnReoQty"), HtmlInputHidden).Value
             oSrItemDTO.Srn_Qty = CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnQty"), HtmlInputHidden).Value
             oSrDTO.ReqStoreItem.Add(oSrItemDTO)
-            GoTo REQUEST_ADDED
-NEXT_ROW:
-REQUEST_ADDED:
         Next
 
         SaveData = oStoreReqBLL.InsertRequisitionRequest(oSrDTO)
@@ -173,7 +169,7 @@ REQUEST_ADDED:
         oSrDTO.UserCode = Session("UserCode").ToString
         Dim iIndex As Integer
         For iIndex = 0 To Me.RptrStoreRequestTable.Items.Count - 1
-            If CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnItemCancel"), HtmlInputHidden).Value = "C" And CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnDBSerialNo"), HtmlInputHidden).Value = "NIL" Then GoTo NEXT_ROW
+            If CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnItemCancel"), HtmlInputHidden).Value = "C" And CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnDBSerialNo"), HtmlInputHidden).Value = "NIL" Then Continue For
             Dim oSrItemDTO As New StoreRequisItem
             oSrItemDTO.DbSerialNo = CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnDBSerialNo"), HtmlInputHidden).Value
             oSrItemDTO.SrItem_Order = CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnItemOrder"), HtmlInputHidden).Value
@@ -183,9 +179,6 @@ REQUEST_ADDED:
             oSrItemDTO.ReoQty = CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnReoQty"), HtmlInputHidden).Value
             oSrItemDTO.Srn_Qty = CType(Me.RptrStoreRequestTable.Items(iIndex).FindControl("hdnQty"), HtmlInputHidden).Value
             oSrDTO.ReqStoreItem.Add(oSrItemDTO)
-            GoTo REQUEST_ADDED
-NEXT_ROW:
-REQUEST_ADDED:
         Next
 
         UpdateDate = oStoreReqBLL.UpdateRequisitionRequest(oSrDTO)
@@ -242,7 +235,6 @@ REQUEST_ADDED:
 
     End Function
     Protected Sub Page_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Dim oGenFunction As New GenFunction
         If Not IsPostBack Then 'execute for the first runtime execution
             Call LoadPageInitData()
             Call LoadStorePharmacyList()
