@@ -97,9 +97,8 @@ Public Class store_storerequisition_aspx
     <DebuggerNonUserCode()>
     Private Function __BuildControl__control2() As HtmlHead
         Dim head As New HtmlHead("head")
-        Dim title As HtmlTitle = __BuildControl__control3()
         Dim parser As IParserAccessor = head
-        parser.AddParsedSubObject(title)
+        parser.AddParsedSubObject(__BuildControl__control3())
         parser.AddParsedSubObject(__BuildControl__control4())
         parser.AddParsedSubObject(__BuildControl__control5())
         parser.AddParsedSubObject(__BuildControl__control6())
@@ -318,9 +317,8 @@ Public Class store_storerequisition_aspx
         selectControl.ID = "sel_ReqTyle"
         CType(selectControl, IAttributeAccessor).SetAttribute("class", "input_allocate bedshift_popup_txt2 Mandatory jumpFocusToNext")
         CType(selectControl, IAttributeAccessor).SetAttribute("tabindex", "1")
-        Dim firstItem As ListItem = __BuildControl__control10()
         Dim parser As IParserAccessor = selectControl
-        parser.AddParsedSubObject(firstItem)
+        parser.AddParsedSubObject(__BuildControl__control10())
         parser.AddParsedSubObject(__BuildControl__control11())
         Return selectControl
     End Function
@@ -363,9 +361,8 @@ Public Class store_storerequisition_aspx
         selectControl.ID = "Sel_Priority"
         CType(selectControl, IAttributeAccessor).SetAttribute("class", "input_allocate bedshift_popup_txt2 Mandatory jumpFocusToNext")
         CType(selectControl, IAttributeAccessor).SetAttribute("tabindex", "2")
-        Dim firstItem As ListItem = __BuildControl__control12()
         Dim parser As IParserAccessor = selectControl
-        parser.AddParsedSubObject(firstItem)
+        parser.AddParsedSubObject(__BuildControl__control12())
         parser.AddParsedSubObject(__BuildControl__control13())
         Return selectControl
     End Function
@@ -432,9 +429,8 @@ Public Class store_storerequisition_aspx
         selectControl.ID = "Sel_ReqTo"
         CType(selectControl, IAttributeAccessor).SetAttribute("class", "input_allocate bedshift_popup_txt2 Mandatory jumpFocusToNext")
         CType(selectControl, IAttributeAccessor).SetAttribute("tabindex", "3")
-        Dim firstItem As ListItem = __BuildControl__control14()
         Dim parser As IParserAccessor = selectControl
-        parser.AddParsedSubObject(firstItem)
+        parser.AddParsedSubObject(__BuildControl__control14())
         parser.AddParsedSubObject(__BuildControl__control15())
         Return selectControl
     End Function
@@ -1014,9 +1010,8 @@ Public Class store_storerequisition_aspx
 
     <DebuggerNonUserCode()>
     Private Sub __BuildControl__control43(ByVal container As Control)
-        Dim rowLiteral As DataBoundLiteralControl = __BuildControl__control44()
         Dim parser As IParserAccessor = container
-        parser.AddParsedSubObject(rowLiteral)
+        parser.AddParsedSubObject(__BuildControl__control44())
         parser.AddParsedSubObject(__BuildControl__control45())
         parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                                    </td>" & vbCrLf & "                                    <td class='' style=""width: 1px"">" & vbCrLf & "                                        "))
         parser.AddParsedSubObject(__BuildControl__control46())
@@ -1193,9 +1188,8 @@ Public Class store_storerequisition_aspx
         ' InitializeCulture runs before any control is created, so the culture-dependent
         ' formatting in the bindings uses the culture it sets.
         InitializeCulture()
-        Dim head As HtmlHead = __BuildControl__control2()
         Dim parser As IParserAccessor = ctrl
-        parser.AddParsedSubObject(head)
+        parser.AddParsedSubObject(__BuildControl__control2())
         parser.AddParsedSubObject(__BuildControlStoreRequisition())
         ' With a render delegate set, the page's children are not rendered automatically. Only
         ' controls that __Render__control1 renders explicitly reach the output, so a new top-level
